@@ -99,15 +99,21 @@ Public Class frmMain
 
         'Determine the current directory
         If Len(CurDir()) > 3 Then
-            m_strStartDir = CurDir() & "\"
+            m_strStartDir = CurDir() & Path.DirectorySeparatorChar
         Else
             m_strStartDir = CurDir()
         End If
-        m_strCache = m_strStartDir & "Cache\"
+        m_strCache = m_strStartDir & "Cache" & Path.DirectorySeparatorChar
         If Not Directory.Exists(m_strCache) Then Directory.CreateDirectory(m_strCache)
         Me.Refresh()
 
         m_blnFree = False
+        Dim dlgRegister As New frmRegister
+        dlgRegister.Title = m_strTitle
+        dlgRegister.Prefix = "EPS"
+        dlgRegister.ShowDialog(Me)
+        If Not dlgRegister.Registered Then m_blnFree = True
+        m_strUserName = dlgRegister.UserName
 
         Dim aryProcesses() As Process = Process.GetProcessesByName("GoogleEarth")
         aryProcesses = Process.GetProcesses
