@@ -83,14 +83,14 @@ Public Class TransparentGIF
 			
 			Dim pscan As IntPtr = bmpData.Scan0
 			Dim iOffset As Integer
-			Dim iSource As Integer
+			Dim iSource As IntPtr
 			
 			' A negative stride means a bottom-up bitmap, so the lowest address is the last row
 			' and the single copy must start there.
 			If bmpData.Stride > 0 Then
-				iSource = pscan.ToInt32
+				iSource = pscan
 			Else
-				iSource = pscan.ToInt32 + bmpData.Stride * (intHeight - 1)
+				iSource = pscan + bmpData.Stride * (intHeight - 1)
 			End If
 			
 			Dim stride As Integer = Math.Abs(bmpData.Stride)

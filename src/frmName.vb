@@ -1,6 +1,6 @@
 ''' <summary>
-''' Setting DialogResult to None keeps the dialog open, overriding the OK result that btnOK assigns,
-''' so the user can correct the name.
+''' btnOK_Click sets DialogResult to OK only for an accepted name; leaving it None keeps the dialog
+''' open, so the user can correct the name.
 ''' </summary>
 Public Class frmName
 
@@ -61,5 +61,6 @@ Public Class frmName
             DialogResult = DialogResult.None
             Return
         End If
+        DialogResult = DialogResult.OK
     End Sub
 End Class

@@ -122,10 +122,10 @@ Public Class frmSynch
                 ' All failed checks are gathered into one message, so the user sees them together.
                 If strMsg <> "" Then
                     MessageBox.Show(strMsg, MainForm.m_strTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    ' btnOK has DialogResult OK, so the form would close after this click;
-                    ' resetting it to None keeps the dialog open so the user can correct the
-                    ' entries.
+                    ' DialogResult is set to OK only at the end of this handler, so leaving it
+                    ' None here keeps the dialog open so the user can correct the entries.
                     DialogResult = DialogResult.None
+                    Exit Sub
                 Else
                     'Change the view
                     objViewInfo.Longitude = CDbl(txtLongitude.Text)
@@ -142,6 +142,7 @@ Public Class frmSynch
         Catch ex As Exception
             MessageBox.Show("Error setting view." & vbCrLf & vbCrLf & ex.Message, MainForm.m_strTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
+        DialogResult = DialogResult.OK
 
     End Sub
 

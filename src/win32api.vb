@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' RtlMoveMemory copies cbCopy bytes from the array to address hpvDest.
+''' CopyArrayTo copies cbCopy bytes from the array to address hpvDest.
 ''' </summary>
 Public Class win32api
 	
@@ -12,7 +12,9 @@ Public Class win32api
 	
 	
 	
-	Public Declare Auto Sub CopyArrayTo Lib "KERNEL32.DLL" Alias "RtlMoveMemory" (ByVal hpvDest As Integer, ByVal hpvSource() As Byte, ByVal cbCopy As Integer)
+	Public Shared Sub CopyArrayTo(ByVal hpvDest As IntPtr, ByVal hpvSource() As Byte, ByVal cbCopy As Integer)
+		System.Runtime.InteropServices.Marshal.Copy(hpvSource, 0, hpvDest, cbCopy)
+	End Sub
 	
 	
 End Class

@@ -5,7 +5,7 @@ Imports EARTHLib
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Starts the program as a user does, through Module1.Main on a UI thread of its own, in a fresh
+''' Starts the program as a user does, through Module1.Main on a UI thread, in a fresh
 ''' working folder, with the globe stand-in back at its starting view. The test acts on the forms
 ''' from its own thread and answers the dialogs as a user would.
 ''' </summary>
@@ -13,9 +13,12 @@ Friend NotInheritable Class ProgramRun
     Implements IDisposable
 
     Private Const TimeoutMs As Integer = 30000
-    Private ReadOnly m_thread As Thread
-    Private ReadOnly m_ready As New ManualResetEventSlim
-    Private m_helper As Control
+    ' One UI thread serves every run: under Mono a new thread may inherit another's stale state.
+    Private Shared ReadOnly s_jobs As New Concurrent.BlockingCollection(Of Action)
+    Private Shared s_helper As Control
+    Private Shared s_current As ProgramRun
+    Private Shared s_thread As Thread
+    Private ReadOnly m_done As New ManualResetEventSlim
     Private m_error As Exception
     Public ReadOnly Folder As String
     Public ReadOnly Globe As New KHInterface
@@ -26,24 +29,36 @@ Friend NotInheritable Class ProgramRun
         If licence IsNot Nothing Then File.WriteAllLines(Path.Combine(Folder, "eps.lic"), licence)
         Environment.CurrentDirectory = Folder
         SetView(0, 0, 10000000, 0, 0)
-        m_thread = New Thread(AddressOf UiThread)
-        m_thread.SetApartmentState(ApartmentState.STA)
-        m_thread.Start()
-        m_ready.Wait()
+        s_current = Me
+        If s_thread Is Nothing Then s_thread = StartUiThread()
+        s_jobs.Add(Sub()
+                       Try
+                           Module1.Main()
+                       Catch ex As Exception
+                           m_error = ex
+                       Finally
+                           m_done.Set()
+                       End Try
+                   End Sub)
     End Sub
 
-    Private Sub UiThread()
-        m_helper = New Control
-        m_helper.CreateControl()
-        Dim handle As IntPtr = m_helper.Handle
-        AddHandler Application.ThreadException, Sub(sender, e) m_error = e.Exception
-        m_ready.Set()
-        Try
-            Module1.Main()
-        Catch ex As Exception
-            m_error = ex
-        End Try
-    End Sub
+    Private Shared Function StartUiThread() As Thread
+        Dim ready As New ManualResetEventSlim
+        Dim ui As New Thread(Sub()
+                                 s_helper = New Control
+                                 Dim handle As IntPtr = s_helper.Handle
+                                 AddHandler Application.ThreadException, Sub(sender, e) s_current.m_error = e.Exception
+                                 ready.Set()
+                                 For Each job As Action In s_jobs.GetConsumingEnumerable
+                                     job()
+                                 Next
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        ready.Wait()
+        Return ui
+    End Function
 
     Public Sub SetView(ByVal longitude As Double, ByVal latitude As Double, ByVal range As Double, ByVal tilt As Double, ByVal azimuth As Double)
         Globe.setView(New KHViewInfo With {.Longitude = longitude, .Latitude = latitude, .Range = range, .Tilt = tilt, .Azimuth = azimuth}, CoordinateSystemEnum.KH_CS_LATLON, 0)
@@ -51,22 +66,22 @@ Friend NotInheritable Class ProgramRun
 
     ''' <summary>Runs f on the UI thread and returns its result; f must not open a modal dialog.</summary>
     Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
-        Return DirectCast(m_helper.Invoke(f), T)
+        Return DirectCast(s_helper.Invoke(f), T)
     End Function
 
     Public Sub Ui(ByVal a As Action)
-        m_helper.Invoke(a)
+        s_helper.Invoke(a)
     End Sub
 
     ''' <summary>Starts a on the UI thread and returns at once, for a user's action that opens a dialog.</summary>
     Public Sub Post(ByVal a As Action)
-        m_helper.BeginInvoke(a)
+        s_helper.BeginInvoke(a)
     End Sub
 
     Public Sub WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal what As String = "condition")
         Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew
         Do Until Ui(condition)
-            If m_error IsNot Nothing Then Throw New Exception("The program failed.", m_error)
+            If m_error IsNot Nothing Then Throw New Exception("The program failed: " & m_error.ToString, m_error)
             If sw.ElapsedMilliseconds > TimeoutMs Then Throw New TimeoutException("Waited in vain for " & what)
             Thread.Sleep(20)
         Loop
@@ -88,7 +103,8 @@ Friend NotInheritable Class ProgramRun
         Dim box As Form = Ui(Function() OpenForm(Of Form)("MessageBoxForm"))
         Dim text As String = Ui(Function() CStr(box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
         Post(Sub() box.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick())
-        WaitUntil(Function() Not box.Visible, "the message box to close")
+        ' Once its window is gone the box's own message loop has ended too.
+        WaitUntil(Function() Not box.IsHandleCreated, "the message box to close")
         Return text
     End Function
 
@@ -135,15 +151,32 @@ Friend NotInheritable Class ProgramRun
         Return Ui(Function() New Bitmap(main.picPaint.Image))
     End Function
 
+    ''' <summary>Closes the topmost window: a dialog as its Cancel does, then the main window.</summary>
+    Private Sub CloseTopWindow()
+        Dim top As Form = OpenForm(Of Form)(Nothing)
+        If top Is Nothing Then Return
+        If top.Modal Then
+            top.DialogResult = DialogResult.Cancel
+        ElseIf New Diagnostics.StackTrace().GetFrames().Count(Function(f) f.GetMethod().Name = "RunLoop") = 1 Then
+            ' Only from the main window's own message loop: Mono does not end it when the main window
+            ' closes inside a dialog's loop.
+            top.Close()
+        End If
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        If m_thread.IsAlive Then Post(Sub() Application.ExitThread())
-        m_thread.Join(TimeoutMs)
+        Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew
+        Do Until m_done.IsSet
+            If sw.ElapsedMilliseconds > TimeoutMs Then Throw New TimeoutException("The program did not close.")
+            Post(AddressOf CloseTopWindow)
+            m_done.Wait(200)
+        Loop
         Environment.CurrentDirectory = Path.GetTempPath()
         Try
             Directory.Delete(Folder, True)
         Catch
         End Try
-        If m_error IsNot Nothing Then Throw New Exception("The program failed.", m_error)
+        If m_error IsNot Nothing Then Throw New Exception("The program failed: " & m_error.ToString, m_error)
     End Sub
 
 End Class

@@ -11,4 +11,20 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ContinueUnregistered_AboutShowsProgramNameIconAndUnregistered()
+        Using run As New ProgramRun
+            Dim register As frmRegister = run.WaitFor(Of frmRegister)()
+            Assert.Equal("EarthPaint Registration", run.Ui(Function() register.Text))
+            Dim main As frmMain = run.StartUnregistered()
+            run.Post(Sub() main.miHelpAbout.PerformClick())
+            Dim about As frmAbout = run.WaitFor(Of frmAbout)()
+            Assert.Equal("About EarthPaint", run.Ui(Function() about.Text))
+            Assert.Equal("EarthPaint", run.Ui(Function() about.lblProgramName.Text))
+            Assert.Equal("Unregistered", run.Ui(Function() about.lblUserName.Text))
+            Assert.NotNull(run.Ui(Function() about.picIcon.Image))
+            run.Ui(Sub() about.btnOK.PerformClick())
+        End Using
+    End Sub
+
 End Class
