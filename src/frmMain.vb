@@ -953,10 +953,10 @@ Public Class frmMain
             ' Linear interpolation between the west and east extents of the last synchronized
             ' view. With West = -100, East = -90, Width = 1000 and X = 250, the longitude is
             ' -100 + 0.25 * 10 = -97.5.
-            m_dblLocalLon = m_dblWest + (m_intX2 / picPaint.Width) * (m_dblEast - m_dblWest)
+            m_dblLocalLon = m_dblWest + (m_intX2 / m_bmpDrawLayer.Width) * (m_dblEast - m_dblWest)
             ' Screen Y grows downward, so it is flipped: Y = 0 maps to North and Y = Height
             ' maps to South.
-            m_dblLocalLat = m_dblSouth + ((picPaint.Height - m_intY2) / picPaint.Height) * (m_dblNorth - m_dblSouth)
+            m_dblLocalLat = m_dblSouth + ((m_bmpDrawLayer.Height - m_intY2) / m_bmpDrawLayer.Height) * (m_dblNorth - m_dblSouth)
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 Select Case m_intDrawTool
                     Case DrawingToolEnum.conDrawPencil, DrawingToolEnum.conDrawEraser

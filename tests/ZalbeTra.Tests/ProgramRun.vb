@@ -146,6 +146,22 @@ Friend NotInheritable Class ProgramRun
         Mouse(main, "MouseUp", x2, y2)
     End Sub
 
+    ''' <summary>Clicks a toolbar button: raises tbMain's own ButtonClick, without waiting for it.</summary>
+    Public Sub Toolbar(ByVal main As frmMain, ByVal button As ToolBarButton)
+        Post(Sub() GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.tbMain, New Object() {New ToolBarButtonClickEventArgs(button)}))
+    End Sub
+
+    ''' <summary>Counts the drawn (not fully transparent) pixels of the layer inside the area.</summary>
+    Public Shared Function Ink(ByVal layer As Bitmap, ByVal area As Rectangle) As Integer
+        Dim count As Integer
+        For x As Integer = Math.Max(area.Left, 0) To Math.Min(area.Right, layer.Width) - 1
+            For y As Integer = Math.Max(area.Top, 0) To Math.Min(area.Bottom, layer.Height) - 1
+                If layer.GetPixel(x, y).A > 0 Then count += 1
+            Next
+        Next
+        Return count
+    End Function
+
     ''' <summary>A copy of the draw layer as picPaint shows it.</summary>
     Public Function Layer(ByVal main As frmMain) As Bitmap
         Return Ui(Function() New Bitmap(main.picPaint.Image))
