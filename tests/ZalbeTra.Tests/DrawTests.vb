@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 Public Class DrawTests
 
     Private Shared Sub Click(ByVal run As ProgramRun, ByVal main As frmMain, ByVal x As Integer, ByVal y As Integer)
@@ -6,6 +8,17 @@ Public Class DrawTests
         run.Mouse(main, "MouseUp", x, y)
     End Sub
 
+    ''' <summary>What picPaint paints over its layer while a gesture is under way.</summary>
+    Private Shared Function Preview(ByVal run As ProgramRun, ByVal main As frmMain) As Bitmap
+        Return run.Ui(Function()
+                          Dim shot As New Bitmap(main.picPaint.Width, main.picPaint.Height)
+                          Using g As Graphics = Graphics.FromImage(shot)
+                              GetType(Control).GetMethod("OnPaint", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.picPaint, New Object() {New PaintEventArgs(g, main.picPaint.ClientRectangle)})
+                          End Using
+                          Return shot
+                      End Function)
+    End Function
+
     <Fact>
     Public Sub EachTool_DrawsInThePenColourWhereTheMouseWent_AndNowhereElse()
         Using run As New ProgramRun
@@ -13,7 +26,10 @@ Public Class DrawTests
             Dim drawn As New List(Of Rectangle)
 
             run.Ui(Sub() main.miDrawLine.PerformClick())
-            run.Drag(main, 20, 20, 120, 20)
+            run.Mouse(main, "MouseDown", 20, 20)
+            run.Mouse(main, "MouseMove", 120, 20)
+            Assert.Equal(127, Preview(run, main).GetPixel(70, 20).A)
+            run.Mouse(main, "MouseUp", 120, 20)
             drawn.Add(Rectangle.FromLTRB(18, 18, 123, 23))
 
             run.Ui(Sub() main.miDrawRectangle.PerformClick())
