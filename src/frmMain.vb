@@ -512,6 +512,7 @@ Public Class frmMain
             m_sngAzimuth = m_objViewInfo.Azimuth
             InitializeImage()
             SynchronizeView()
+            miZoom100.PerformClick()
         End If
     End Sub
 
@@ -585,6 +586,7 @@ Public Class frmMain
         If sender.Equals(miFileNew) Then
             InitializeImage()
             SynchronizeView()
+            miZoom100.PerformClick()
 
         ElseIf sender.Equals(miFileOpen) Then
 

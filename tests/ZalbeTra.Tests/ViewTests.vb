@@ -1,7 +1,7 @@
 Public Class ViewTests
 
     <Fact>
-    Public Sub Zoom200_DoublesThePicture_AndTheMouseDrawsAtHalfItsPosition()
+    Public Sub Zoom200_DoublesThePicture_AndTheMouseDrawsAtHalfItsPosition_UntilFileNew()
         Using run As New ProgramRun
             Dim main As frmMain = run.StartUnregistered()
             Dim shot As Size = run.Ui(Function() main.picPaint.Size)
@@ -15,6 +15,17 @@ Public Class ViewTests
             Assert.Equal(shot, layer.Size)
             Assert.Equal(Color.Black.ToArgb, layer.GetPixel(150, 100).ToArgb)
             Assert.Equal(0, ProgramRun.Ink(layer, New Rectangle(250, 95, 200, 110)))
+
+            ' File > New takes a full-size screenshot: the zoom goes back to 100 % with it.
+            run.Toolbar(main, main.tbbFileNew)
+            Assert.Equal(shot, run.Ui(Function() main.picPaint.Size))
+            Assert.True(run.Ui(Function() main.cmZoom.MenuItems(1).Checked AndAlso main.miViewZoom.MenuItems(1).Checked _
+                AndAlso Not main.cmZoom.MenuItems(2).Checked AndAlso Not main.miViewZoom.MenuItems(2).Checked))
+            run.Drag(main, 100, 200, 300, 200)
+            layer = run.Layer(main)
+            Assert.Equal(Color.Black.ToArgb, layer.GetPixel(200, 200).ToArgb)
+            Assert.Equal(0, ProgramRun.Ink(layer, New Rectangle(40, 90, 120, 20)))
+            Assert.Equal(0, ProgramRun.Ink(layer, New Rectangle(190, 390, 420, 20)))
         End Using
     End Sub
 
