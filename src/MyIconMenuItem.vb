@@ -29,13 +29,13 @@ Public Class MyIconMenuItem
         format.SetTabStops(50, New Single() {0})
 
         ' Taller of icon and font plus 6 leaves 3 px above and below, e.g. a 16 px icon gives 22.
-        If icon.Height > font.Height Then
+        If Not icon Is Nothing AndAlso icon.Height > font.Height Then
             e.ItemHeight = icon.Height + 6
         Else
             e.ItemHeight = font.Height + 6
         End If
 
-        e.ItemWidth = CInt(e.Graphics.MeasureString(AppendShortcut(), font, 1000, format).Width) + icon.Width + 5
+        e.ItemWidth = CInt(e.Graphics.MeasureString(AppendShortcut(), font, 1000, format).Width) + If(icon Is Nothing, 0, icon.Width) + 5
 
         format.Dispose()
     End Sub
@@ -68,7 +68,7 @@ Public Class MyIconMenuItem
             AppendShortcut(), _
             font, _
             brush, _
-            e.Bounds.Left + icon.Width + 10, _
+            e.Bounds.Left + If(icon Is Nothing, 0, icon.Width) + 10, _
             e.Bounds.Top + 2, _
             format _
         )

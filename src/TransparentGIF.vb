@@ -129,6 +129,7 @@ Public Class TransparentGIF
 			Dim api As New win32api
 			' Copies the whole buffer in one call, so it must be in memory order.
 			api.CopyArrayTo(iSource, idxs, intHeight * stride)
+			bmpSource.Dispose()
 			
 			bmpTarget.UnlockBits(bmpData)
 			RecolorGif = bmpTarget

@@ -173,7 +173,6 @@ Public Class frmMain
         Next
         Try
             Kill(m_strStartDir & "*.kml")
-            Kill(m_strStartDir & "*.vb")
         Catch
         End Try
 
@@ -207,6 +206,7 @@ Public Class frmMain
             'Set the size of the image
             picPaint.Image = Image.FromFile(strFileName)
             picPaint.SizeMode = PictureBoxSizeMode.AutoSize
+            picPaint.Image.Dispose()
             picPaint.Image = Nothing
 
             'Set up the draw layer
@@ -271,6 +271,7 @@ Public Class frmMain
             m_objGE.SaveScreenShot(m_strBackgroundImage, 80)
             Do
             Loop Until File.Exists(m_strBackgroundImage)
+            If Not picPaint.BackgroundImage Is Nothing Then picPaint.BackgroundImage.Dispose()
             picPaint.BackgroundImage = Image.FromFile(m_strBackgroundImage)
 
         Catch ex
@@ -392,11 +393,11 @@ Public Class frmMain
             strXml = strXml & "  <LatLonBox>" & vbCrLf
             ' The overlay is rotated by the negated heading, so a view at heading 30 produces
             ' a rotation of -30.
-            strXml = strXml & "    <rotation>" & -sngRotation.ToString & "</rotation>" & vbCrLf
-            strXml = strXml & "    <north>" & dblNorth.ToString & "</north>" & vbCrLf
-            strXml = strXml & "    <south>" & dblSouth.ToString & "</south>" & vbCrLf
-            strXml = strXml & "    <east>" & dblEast.ToString & "</east>" & vbCrLf
-            strXml = strXml & "    <west>" & dblWest.ToString & "</west>" & vbCrLf
+            strXml = strXml & "    <rotation>" & (-sngRotation).ToString(Globalization.CultureInfo.InvariantCulture) & "</rotation>" & vbCrLf
+            strXml = strXml & "    <north>" & dblNorth.ToString(Globalization.CultureInfo.InvariantCulture) & "</north>" & vbCrLf
+            strXml = strXml & "    <south>" & dblSouth.ToString(Globalization.CultureInfo.InvariantCulture) & "</south>" & vbCrLf
+            strXml = strXml & "    <east>" & dblEast.ToString(Globalization.CultureInfo.InvariantCulture) & "</east>" & vbCrLf
+            strXml = strXml & "    <west>" & dblWest.ToString(Globalization.CultureInfo.InvariantCulture) & "</west>" & vbCrLf
             strXml = strXml & "  </LatLonBox>" & vbCrLf
             strXml = strXml & "</GroundOverlay>" & vbCrLf
             strXml = strXml & "</kml>"
@@ -778,9 +779,10 @@ Public Class frmMain
 
         If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             For intCounter = 1 To cmColor.MenuItems.Count
-                ' Only the toolbar colour menu checks are cleared, since a custom colour has
-                ' no item of its own.
+                ' The checks of both colour menus are cleared, since a custom colour has no
+                ' item of its own.
                 cmColor.MenuItems(intCounter - 1).Checked = False
+                miDrawColor.MenuItems(intCounter - 1).Checked = False
             Next intCounter
             m_clrPenColor = dlg.Color
         End If
@@ -836,6 +838,8 @@ Public Class frmMain
             objGraphics = Graphics.FromImage(bmpNew)
             objGraphics.DrawImage(bmpCurrent, 0, 0, intWidth, intHeight)
             objGraphics.Dispose()
+            bmpCurrent.Dispose()
+            If Not picPaint.BackgroundImage Is Nothing Then picPaint.BackgroundImage.Dispose()
             picPaint.BackgroundImage = bmpNew
             ' StretchImage scales the unscaled draw layer up or down to the new box size. This
             ' is why mouse coordinates are divided by m_sngZoom before drawing.
@@ -1090,10 +1094,10 @@ Public Class frmMain
                         ' Dragging right moves the centre west by the dragged fraction of the
                         ' view width. With West = -100, East = -90 and Width = 1000, a
                         ' 100-pixel drag right lowers longitude by 1 degree.
-                        m_dblLongitude = m_dblLongitude - ((m_intX2 - m_intX1) / picPaint.Width) * (m_dblEast - m_dblWest)
+                        m_dblLongitude = m_dblLongitude - ((m_intX2 - m_intX1) / m_bmpDrawLayer.Width) * (m_dblEast - m_dblWest)
                         ' Y1 - Y2 accounts for screen Y growing downward: dragging down raises
                         ' the latitude of the centre.
-                        m_dblLatitude = m_dblLatitude - ((m_intY1 - m_intY2) / picPaint.Height) * (m_dblNorth - m_dblSouth)
+                        m_dblLatitude = m_dblLatitude - ((m_intY1 - m_intY2) / m_bmpDrawLayer.Height) * (m_dblNorth - m_dblSouth)
                         m_sngRange = m_sngRange
                         m_sngTilt = 0
                         m_sngAzimuth = 0

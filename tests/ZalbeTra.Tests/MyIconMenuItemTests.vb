@@ -20,4 +20,15 @@ Public Class MyIconMenuItemTests
                     Measure(New MyIconMenuItem("&Save", Nothing, Shortcut.None, small)).ItemWidth)
     End Sub
 
+    <Fact>
+    Public Sub WithoutAnIcon_MeasuresByTheFontAndDrawsTheCaption()
+        Dim item As New MyIconMenuItem("&Save", Nothing, Shortcut.CtrlS, Nothing)
+        Assert.Equal(SystemInformation.MenuFont.Height + 6, Measure(item).ItemHeight)
+        Using bmp As New Bitmap(200, 30), g As Graphics = Graphics.FromImage(bmp)
+            Dim e As New DrawItemEventArgs(g, SystemInformation.MenuFont, New Rectangle(0, 0, 200, 30), 0, DrawItemState.None)
+            GetType(MenuItem).GetMethod("OnDrawItem", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item, New Object() {e})
+            Assert.NotEqual(bmp.GetPixel(0, 0).ToArgb, Enumerable.Range(0, 30).Select(Function(x) bmp.GetPixel(x, 12).ToArgb).Min())
+        End Using
+    End Sub
+
 End Class

@@ -68,16 +68,19 @@ Public Class ViewTests
     End Sub
 
     <Fact>
-    Public Sub FileExit_ClosesAndDeletesTheScreenshotsAndTheWorkingFoldersKml()
+    Public Sub FileExit_ClosesAndDeletesTheScreenshotsAndTheWorkingFoldersKml_AndNothingElse()
         Using run As New ProgramRun
             Dim main As frmMain = run.StartUnregistered()
             Dim kml As String = Path.Combine(run.Folder, "old.kml")
             File.WriteAllText(kml, "<kml/>")
+            Dim code As String = Path.Combine(run.Folder, "Mine.vb")
+            File.WriteAllText(code, "Module Mine" & vbCrLf & "End Module")
             Assert.NotEmpty(Directory.GetFiles(main.m_strCache, "*.jpg"))
             run.Post(Sub() main.miFileExit.PerformClick())
             run.WaitUntil(Function() main.IsDisposed OrElse Not main.Visible, "the main window to close")
             Assert.Empty(Directory.GetFiles(main.m_strCache, "*.jpg"))
             Assert.False(File.Exists(kml))
+            Assert.True(File.Exists(code))
         End Using
     End Sub
 
