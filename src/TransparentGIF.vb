@@ -30,11 +30,8 @@ Public Class TransparentGIF
 		
 		Try
 			Dim intMaxPaletteIndex As Integer = 256
-			Dim intX As Integer
-			Dim intY As Integer
 			Dim intWidth As Integer = image.Width
 			Dim intHeight As Integer = image.Height
-			Dim intPixelArrayIndex As Integer
 			Dim bmpData As BitmapData
 			Dim bmpTarget As Bitmap = New Bitmap(intWidth, intHeight, PixelFormat.Format8bppIndexed)
 			Dim palette As ColorPalette = GetColorPalette()
@@ -126,9 +123,8 @@ Public Class TransparentGIF
 				Next
 			Next
 			
-			Dim api As New win32api
 			' Copies the whole buffer in one call, so it must be in memory order.
-			api.CopyArrayTo(iSource, idxs, intHeight * stride)
+			win32api.CopyArrayTo(iSource, idxs, intHeight * stride)
 			bmpSource.Dispose()
 			
 			bmpTarget.UnlockBits(bmpData)
