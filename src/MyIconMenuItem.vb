@@ -84,28 +84,22 @@ Public Class MyIconMenuItem
 
         sCaption = Me.Text
 
-        ' A Shortcut of 0 means none, so the caption is returned alone.
-        If Me.ShowShortcut = True And Me.Shortcut <> 0 Then
+        ' Without a shortcut the caption is returned alone.
+        If Me.ShowShortcut = True And Me.Shortcut <> System.Windows.Forms.Shortcut.None Then
             Dim sKey As String
 
             Dim KeyCodeConverter As _
                       System.ComponentModel.TypeConverter
 
-            Dim kShortcut As System.Windows.Forms.Shortcut
-
-            kShortcut = CType(System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.C, System.Windows.Forms.Shortcut)
-
             KeyCodeConverter = _
                                   System.ComponentModel.TypeDescriptor.GetConverter(GetType(System.Windows.Forms.Keys))
 
-            Dim MenuKey As New System.Windows.Forms.Keys
-
-            MenuKey = Me.Shortcut
+            Dim MenuKey As System.Windows.Forms.Keys = Me.Shortcut
 
             ' The Keys converter turns the shortcut value into readable text such as "Ctrl+S".
             sKey = KeyCodeConverter.ConvertToString(MenuKey)
 
-            sCaption = Me.Text & Convert.ToChar(9) & sKey
+            sCaption = Me.Text & vbTab & sKey
 
         End If
 
