@@ -124,7 +124,7 @@ Public Class frmMain
 
         'Set up an instance of Google Earth here to use throughout the project
         m_objGE = New KHInterface
-        m_objViewInfo = m_objGE.currentView(1)
+        m_objViewInfo = m_objGE.currentView(CoordinateSystemEnum.KH_CS_LATLON)
         m_objViewExtents = m_objGE.currentViewExtents
 
         'Clone the color and size menus into the draw menu
@@ -249,7 +249,7 @@ Public Class frmMain
             m_objViewInfo.Range = m_sngRange
             m_objViewInfo.Tilt = m_sngTilt
             m_objViewInfo.Azimuth = m_sngAzimuth
-            m_objGE.setView(m_objViewInfo, 1, 1000)
+            m_objGE.setView(m_objViewInfo, CoordinateSystemEnum.KH_CS_LATLON, 1000)
 
             'Reset the synch variables
             m_dblLongitude = m_objViewInfo.Longitude
@@ -324,7 +324,6 @@ Public Class frmMain
         Dim bmpGif As Bitmap
         Dim objGif As New TransparentGIF
         Dim strFileName As String
-        Dim objSaveFileDialog As New SaveFileDialog
         Dim dblNorth As Double
         Dim dblWest As Double
         Dim dblEast As Double
@@ -357,7 +356,7 @@ Public Class frmMain
             'Get the current view in Google Earth
             'THIS CODE ROTATES GOOGLE TO A HEADING OF ZERO
             'INSTEAD OF LEAVING IT WHERE IT IS AT
-            objViewInfo = m_objGE.currentView(1)
+            objViewInfo = m_objGE.currentView(CoordinateSystemEnum.KH_CS_LATLON)
             objViewExtents = m_objGE.currentViewExtents
             sngRotation = objViewInfo.Azimuth
             dblNorth = objViewExtents.North
@@ -370,7 +369,7 @@ Public Class frmMain
             If sngRotation <> 0 Then
                 'Need to create a new view with no heading and re-retrieve
                 objViewInfo.Azimuth = 0
-                m_objGE.setView(objViewInfo, 1, 1000)
+                m_objGE.setView(objViewInfo, CoordinateSystemEnum.KH_CS_LATLON, 1000)
                 ' Gives the view a second to settle before the extents are read again.
                 System.Threading.Thread.Sleep(1000)
                 objViewExtents = m_objGE.currentViewExtents
@@ -410,7 +409,7 @@ Public Class frmMain
             'If we needed to rotate Google Earth then restore
             If sngRotation <> 0 Then
                 objViewInfo.Azimuth = sngRotation
-                m_objGE.setView(objViewInfo, 1, 1000)
+                m_objGE.setView(objViewInfo, CoordinateSystemEnum.KH_CS_LATLON, 1000)
             End If
 
         Catch ex
@@ -504,7 +503,7 @@ Public Class frmMain
             ' The view is re-read from the globe only when the dialog returns OK.
             ' InitializeImage runs before SynchronizeView so the layers are sized to the
             ' screenshot before the background is loaded.
-            m_objViewInfo = m_objGE.currentView(1)
+            m_objViewInfo = m_objGE.currentView(CoordinateSystemEnum.KH_CS_LATLON)
             m_objViewExtents = m_objGE.currentViewExtents
             m_dblLongitude = m_objViewInfo.Longitude
             m_dblLatitude = m_objViewInfo.Latitude
@@ -1045,7 +1044,7 @@ Public Class frmMain
                         dlgText.ShowDialog(Me)
                         If dlgText.DialogResult = Windows.Forms.DialogResult.OK Then
                             ' Text is placed with its top-left corner at the release point.
-                            m_grpDrawLayer.DrawString(dlgText.rtfText.Text, dlgText.rtfText.Font, objBrush, CSng(m_intX2), CSng(m_intY2))
+                            m_grpDrawLayer.DrawString(dlgText.rtfText.Text, dlgText.rtfText.Font, objBrush, m_intX2, m_intY2)
                         End If
                         m_blnPaint = False
 
@@ -1112,12 +1111,6 @@ Public Class frmMain
     End Sub
 
     Private Sub picPaint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles picPaint.Click
-        Dim objPen As Pen
-        Dim objBrush As Brush
-
-        objPen = New Pen(Color.FromArgb(m_intAlpha, m_clrPenColor), CInt(m_intPenWidth))
-        objBrush = New SolidBrush(Color.FromArgb(m_intAlpha, m_clrPenColor))
-
         Select Case m_intDrawTool
             Case DrawingToolEnum.conDrawPolygon, DrawingToolEnum.conDrawFilledPolygon
                 ' Polygon tools set m_blnPaint here rather than on MouseDown, so the rubber
@@ -1225,7 +1218,7 @@ Public Class frmMain
         Dim objBrush As Brush
 
         Try
-            objPen = New Pen(Color.FromArgb(m_intAlpha, m_clrPenColor), CInt(m_intPenWidth))
+            objPen = New Pen(Color.FromArgb(m_intAlpha, m_clrPenColor), m_intPenWidth)
             objBrush = New SolidBrush(Color.FromArgb(m_intAlpha, m_clrPenColor))
 
             Select Case m_intDrawTool
