@@ -114,7 +114,7 @@ Partial Class frmMain
         Me.tbbZoomIn = New System.Windows.Forms.ToolBarButton
         Me.tbbZoomOut = New System.Windows.Forms.ToolBarButton
         Me.tbbPan = New System.Windows.Forms.ToolBarButton
-        Me.tbbSpe4 = New System.Windows.Forms.ToolBarButton
+        Me.tbbSep4 = New System.Windows.Forms.ToolBarButton
         Me.tbbViewSynch = New System.Windows.Forms.ToolBarButton
         Me.tbbViewZoom = New System.Windows.Forms.ToolBarButton
         Me.cmZoom = New System.Windows.Forms.ContextMenu
@@ -364,7 +364,7 @@ Partial Class frmMain
         'tbMain
         '
         Me.tbMain.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
-        Me.tbMain.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tbbFileNew, Me.tbbFileOpen, Me.tbbFileSave, Me.tbbSep0, Me.tbbPencil, Me.tbbText, Me.tbbLine, Me.tbbEllipse, Me.tbbEllipseFilled, Me.tbbRectangle, Me.tbbRectangleFilled, Me.tbbPolygon, Me.tbbPolygonFilled, Me.tbbSep1, Me.tbbEraser, Me.tbbSep2, Me.tbbColor, Me.tbbSize, Me.tbbSep3, Me.tbbZoomIn, Me.tbbZoomOut, Me.tbbPan, Me.tbbSpe4, Me.tbbViewSynch, Me.tbbSep5, Me.tbbViewZoom, Me.tbbSep6, Me.tbbDrawGoogle})
+        Me.tbMain.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.tbbFileNew, Me.tbbFileOpen, Me.tbbFileSave, Me.tbbSep0, Me.tbbPencil, Me.tbbText, Me.tbbLine, Me.tbbEllipse, Me.tbbEllipseFilled, Me.tbbRectangle, Me.tbbRectangleFilled, Me.tbbPolygon, Me.tbbPolygonFilled, Me.tbbSep1, Me.tbbEraser, Me.tbbSep2, Me.tbbColor, Me.tbbSize, Me.tbbSep3, Me.tbbZoomIn, Me.tbbZoomOut, Me.tbbPan, Me.tbbSep4, Me.tbbViewSynch, Me.tbbSep5, Me.tbbViewZoom, Me.tbbSep6, Me.tbbDrawGoogle})
         Me.tbMain.DropDownArrows = True
         Me.tbMain.ImageList = Me.imlMain
         Me.tbMain.Location = New System.Drawing.Point(0, 0)
@@ -653,10 +653,10 @@ Partial Class frmMain
         Me.tbbPan.ToolTipText = "Pan"
         Me.tbbPan.Visible = False
         '
-        'tbbSpe4
+        'tbbSep4
         '
-        Me.tbbSpe4.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
-        Me.tbbSpe4.Visible = False
+        Me.tbbSep4.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        Me.tbbSep4.Visible = False
         '
         'tbbViewSynch
         '
@@ -783,7 +783,7 @@ Partial Class frmMain
     Friend WithEvents miSize10 As System.Windows.Forms.MenuItem
     Friend WithEvents tbbRectangleFilled As System.Windows.Forms.ToolBarButton
     Friend WithEvents tbbLine As System.Windows.Forms.ToolBarButton
-    Friend WithEvents tbbSpe4 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbbSep4 As System.Windows.Forms.ToolBarButton
     Friend WithEvents tbbDrawGoogle As System.Windows.Forms.ToolBarButton
     Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
     Friend WithEvents miColorCustom As System.Windows.Forms.MenuItem
