@@ -19,7 +19,7 @@ Public Class frmStartGE
         Handles tmrStart.Tick
         tmrStart.Enabled = False
         Current = Cursors.WaitCursor
-        Dim x As KHInterface = New KHInterfaceClass
+        Dim objGE As KHInterface = New KHInterfaceClass
         Sleep(10000)
         Current = Cursors.Default
         Me.Close()
