@@ -108,9 +108,17 @@ Friend NotInheritable Class ProgramRun
         Return text
     End Function
 
+    ''' <summary>
+    ''' True on the UI thread when it runs the main window's own message loop, not a dialog's: what
+    ''' opened the dialog has then run to its end.
+    ''' </summary>
+    Private Shared Function InMainLoop() As Boolean
+        Return New Diagnostics.StackTrace().GetFrames().Count(Function(f) f.GetMethod().Name = "RunLoop") = 1
+    End Function
+
     ''' <summary>Waits for the main window once the start's dialogs are done with.</summary>
     Public Function Idle(ByVal main As frmMain) As frmMain
-        WaitUntil(Function() main.tbMain.Enabled AndAlso main.miFile.Enabled AndAlso
+        WaitUntil(Function() InMainLoop() AndAlso main.tbMain.Enabled AndAlso main.miFile.Enabled AndAlso
                       Application.OpenForms.Cast(Of Form).All(Function(f) f Is main OrElse Not f.Visible), "the main window")
         Return main
     End Function
@@ -173,7 +181,7 @@ Friend NotInheritable Class ProgramRun
         If top Is Nothing Then Return
         If top.Modal Then
             top.DialogResult = DialogResult.Cancel
-        ElseIf New Diagnostics.StackTrace().GetFrames().Count(Function(f) f.GetMethod().Name = "RunLoop") = 1 Then
+        ElseIf InMainLoop() Then
             ' Only from the main window's own message loop: Mono does not end it when the main window
             ' closes inside a dialog's loop.
             top.Close()
